@@ -156,7 +156,7 @@ Public Class i68FifaForm
         lblMain.AutoSize = True
         bbBar.SetBounds(110, 286, 360, 48)
         cbJobs.DropDownStyle = ComboBoxStyle.DropDownList
-        cbJobs.SetBounds(190, 240, 375, 24)
+        cbJobs.SetBounds(186, 180, 380, 24)
         Controls.AddRange(New Control() {btnGo, btnExit, btnFlag, btnFifaFS, btnFifaMaster, btnRevMod, lblStatus, lblMain, bbBar, cbJobs})
     End Sub
 

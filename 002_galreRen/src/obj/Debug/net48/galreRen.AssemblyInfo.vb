@@ -15,7 +15,7 @@ Imports System.Reflection
 <Assembly: System.Reflection.AssemblyCompanyAttribute("galreRen"),  _
  Assembly: System.Reflection.AssemblyConfigurationAttribute("Debug"),  _
  Assembly: System.Reflection.AssemblyFileVersionAttribute("1.0.0.0"),  _
- Assembly: System.Reflection.AssemblyInformationalVersionAttribute("1.0.0+ed7e8e94b541bdde2cf5541826840427fc79f27d"),  _
+ Assembly: System.Reflection.AssemblyInformationalVersionAttribute("1.0.0+53ad6b5d0141d664d3b7f79d5e1bd3e3ad2809ca"),  _
  Assembly: System.Reflection.AssemblyProductAttribute("galreRen"),  _
  Assembly: System.Reflection.AssemblyTitleAttribute("galreRen"),  _
  Assembly: System.Reflection.AssemblyVersionAttribute("1.0.0.0"),  _
