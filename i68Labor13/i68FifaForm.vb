@@ -534,7 +534,7 @@ Public Class i68FifaForm
     ''' <summary>Adds every file under the folder, sub-folders included.</summary>
     Public Sub CreatePathFilesList(ByVal folder As String, ByVal fileList As List(Of String))
         If Not Directory.Exists(folder) Then Return
-        For Each found As String In Directory.GetFiles(folder, "*", SearchOption.AllDirectories).OrderBy(Function(f) f)
+        For Each found As String In Directory.GetFiles(folder, "*", SearchOption.AllDirectories).OrderBy(Function(f) f, StringComparer.Ordinal)
             fileList.Add(i68Functions.NativePath(found))
         Next
     End Sub

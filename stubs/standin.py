@@ -107,7 +107,7 @@ Version=Ver. 1.1
 Description=Sample Patch 1.1
 """)
     write(os.path.join(pd, "Patch.Txt"), b"Sample patch: a new kit, a crest, a database and a script.\r\n")
-    for n in ["data/sceneassets/kit/kit_3_0_0.rx3", "data/ui/imgassets/crest/l2.dds",
+    for n in ["data/adboards/adboard_1.rx3", "data/sceneassets/kit/kit_3_0_0.rx3", "data/ui/imgassets/crest/l2.dds",
               "data/db/fifa_ng_db.db", "data/ui/script/menu.lua"]:
         write(os.path.join(pd, *n.split("/")), ("patched " + n).encode())
     write(os.path.join(pd, "faces.rar"), rar([("data/sceneassets/heads/head_9_0.rx3", b"patched head 9")]))

@@ -15,7 +15,7 @@ Imports System.Reflection
 <Assembly: System.Reflection.AssemblyCompanyAttribute("alveNix"),  _
  Assembly: System.Reflection.AssemblyConfigurationAttribute("Debug"),  _
  Assembly: System.Reflection.AssemblyFileVersionAttribute("1.0.0.0"),  _
- Assembly: System.Reflection.AssemblyInformationalVersionAttribute("1.0.0+ed7e8e94b541bdde2cf5541826840427fc79f27d"),  _
+ Assembly: System.Reflection.AssemblyInformationalVersionAttribute("1.0.0+e322056413fd55bc89acef07737e32b325c4b6db"),  _
  Assembly: System.Reflection.AssemblyProductAttribute("alveNix"),  _
  Assembly: System.Reflection.AssemblyTitleAttribute("alveNix"),  _
  Assembly: System.Reflection.AssemblyVersionAttribute("1.0.0.0"),  _

@@ -1,0 +1,69 @@
+''' <summary>What the tests share: the stand-in game and patch, pumping and message boxes.</summary>
+Public Module Helpers
+    Public ReadOnly Property RepoRoot As String
+        Get
+            Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
+            Do Until Directory.Exists(Path.Combine(folder, "stubs"))
+                folder = Path.GetDirectoryName(folder.TrimEnd("/"c))
+            Loop
+            Return folder
+        End Get
+    End Property
+
+    Public Sub StandIn(ByVal kind As String, ByVal folder As String)
+        Dim p As Process = Process.Start(New ProcessStartInfo("python3", """" & Path.Combine(RepoRoot, "stubs", "standin.py") & """ " & kind & " """ & folder & """") With {.UseShellExecute = False})
+        p.WaitForExit()
+    End Sub
+
+    Public Function NewGame() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "game" & Guid.NewGuid.ToString("N"))
+        StandIn("game", folder)
+        i68GameManager.GamePath = folder
+        Return folder
+    End Function
+
+    ''' <summary>Lets the window work until the condition holds, at most ten seconds.</summary>
+    Public Sub Pump(ByVal condition As Func(Of Boolean))
+        Dim limit As Date = Date.Now.AddSeconds(10)
+        Do Until condition() OrElse Date.Now > limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Application.DoEvents()
+    End Sub
+
+    Public Sub WaitWork(ByVal form As i68FifaForm)
+        Pump(Function() form.trdWork Is Nothing OrElse Not form.trdWork.IsAlive)
+    End Sub
+
+    Public Function OpenForm(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault()
+    End Function
+
+    Public Sub CloseAll()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Answers every message box while it runs, keeping the texts shown.</summary>
+    Public Class MessageCatcher
+        Implements IDisposable
+        Public ReadOnly Texts As New List(Of String)
+        Private WithEvents Timer As New Timer With {.Interval = 50, .Enabled = True}
+
+        Private Sub Tick(sender As Object, e As EventArgs) Handles Timer.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If f.GetType().Name <> "MessageBoxForm" Then Continue For
+                Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Texts.Add(CStr(field.GetValue(f)))
+                f.Close()
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Timer.Dispose()
+        End Sub
+    End Class
+End Module
