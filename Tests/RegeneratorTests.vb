@@ -113,18 +113,20 @@ Public Class RegeneratorTests
         Assert.That(form.CurrentStatus, [Is].EqualTo(i68FifaForm.FormStatusModes.IsFinished))
     End Sub
 
+    Private Shared Sub SetCommandLine(ParamArray args As String())
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance
+        Dim app As Object = GetType(Regenerator).Assembly.GetType("alveNix.My.MyProject").GetProperty("Application", flags).GetValue(Nothing)
+        app.GetType().GetProperty("InternalCommandLine", flags).SetValue(app, New ObjectModel.ReadOnlyCollection(Of String)(args))
+    End Sub
+
     <Test>
     Public Sub CommandLineR_SelectsAllArchivesAndRemovesReferencesAtStart()
-        Dim home As String = Path.Combine(Path.GetTempPath(), "home" & Guid.NewGuid.ToString("N"))
-        Dim info As New ProcessStartInfo("mono", """" & GetType(Regenerator).Assembly.Location & """ \r") With {.UseShellExecute = False}
-        info.EnvironmentVariables("HOME") = home
-        info.EnvironmentVariables("MONO_IOMAP") = "all"
-        Directory.CreateDirectory(Path.Combine(home, "lanvinorFIFA13"))
-        File.WriteAllText(Path.Combine(home, "lanvinorFIFA13", "Game.ini"), "[Game]" & vbLf & "Path=" & i68GameManager.GamePath & vbLf)
-        Using program As Process = Process.Start(info)
-            Pump(Function() Records("data1.bh") = 1 AndAlso Records("data0.bh") = 0)
-            program.Kill()
-        End Using
+        SetCommandLine("\r")
+        Try
+            Start()
+        Finally
+            SetCommandLine()
+        End Try
         Assert.That(Records("data0.bh"), [Is].EqualTo(0))
         Assert.That(Records("data1.bh"), [Is].EqualTo(1))
         Assert.That(Records("patch.bh"), [Is].EqualTo(2))

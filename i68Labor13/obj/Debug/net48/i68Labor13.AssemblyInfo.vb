@@ -15,7 +15,7 @@ Imports System.Reflection
 <Assembly: System.Reflection.AssemblyCompanyAttribute("i68Labor13"),  _
  Assembly: System.Reflection.AssemblyConfigurationAttribute("Debug"),  _
  Assembly: System.Reflection.AssemblyFileVersionAttribute("1.0.0.0"),  _
- Assembly: System.Reflection.AssemblyInformationalVersionAttribute("1.0.0+e322056413fd55bc89acef07737e32b325c4b6db"),  _
+ Assembly: System.Reflection.AssemblyInformationalVersionAttribute("1.0.0+421c5eb5ddf471cf8a351fa30031293534e865a5"),  _
  Assembly: System.Reflection.AssemblyProductAttribute("i68Labor13"),  _
  Assembly: System.Reflection.AssemblyTitleAttribute("i68Labor13"),  _
  Assembly: System.Reflection.AssemblyVersionAttribute("1.0.0.0")> 
