@@ -889,7 +889,7 @@ Public Class Patcher
                         End If
                     Case ".txt", ".nfo", ".doc"
                         ' Verifico si tratti di Versioning, Info o altro ed elaboro opportunamente
-                        If IO.Path.GetFileName(newFile.SourceName).ToLower = "patch" & IO.Path.GetExtension(newFile.SourceName) Then
+                        If IO.Path.GetFileName(newFile.SourceName).ToLower = "patch" & IO.Path.GetExtension(newFile.SourceName).ToLower Then
                             ' A patch.txt, .nfo or .doc only enables the Patch menu. Files of
                             ' these types are never added to the install list.
                             mnuDxPatch.Enabled = True
