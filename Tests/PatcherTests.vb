@@ -130,6 +130,14 @@ Public Class PatcherTests
     End Sub
 
     <Test>
+    Public Sub PatchInfo_ShowsPatchTxtElseInfoTxt()
+        Dim form As Patcher = Start()
+        Assert.That(form.mnuDxPatch.Enabled, [Is].True)
+        form.mnuDxPatch.PerformClick()
+        Assert.That(OpenForm(Of i68ShowForm)().txtView.Text, Does.StartWith("Sample patch"))
+    End Sub
+
+    <Test>
     Public Sub Languages_ItalianChangesTextsAndIsKeptForTheNextStart()
         Dim form As Patcher = Start()
         form.mnuDxLanguagesIta.PerformClick()

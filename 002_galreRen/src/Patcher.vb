@@ -809,7 +809,7 @@ Public Class Patcher
                 }
 
                 ' *** Gestione RarFile Pre-Esistente ***
-                Select Case IO.Path.GetExtension(tmpFile)
+                Select Case IO.Path.GetExtension(tmpFile).ToLower
                     Case ".rar"
                         ' *** Container Multiplo "Directory Based" ***
                         Dim NewRAR As New RARWorker
