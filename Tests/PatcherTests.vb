@@ -138,6 +138,13 @@ Public Class PatcherTests
     End Sub
 
     <Test>
+    Public Sub Preview_ListsTheFilesToInstall()
+        Dim form As Patcher = Start()
+        form.btnPreview.PerformClick()
+        Assert.That(OpenForm(Of i68ShowForm)().txtView.Text, Does.Contain("head_9_0.rx3").And.Contain("kit_3_0_0.rx3"))
+    End Sub
+
+    <Test>
     Public Sub Languages_ItalianChangesTextsAndIsKeptForTheNextStart()
         Dim form As Patcher = Start()
         form.mnuDxLanguagesIta.PerformClick()
