@@ -471,12 +471,15 @@ Public Class i68FifaForm
         End Get
     End Property
 
+    ''' <summary>The existing archives of the selected buttons; fails when there is no Game folder.</summary>
     Private Function SelectedArchives() As List(Of String)
+        If Not Directory.Exists(GameFolder) Then Throw New DirectoryNotFoundException(GameFolder)
         Dim result As New List(Of String)
         For i As Integer = 0 To 12
             If Not isBHSelected(i) Then Continue For
             For Each name As String In ArchiveNames(i)
-                If File.Exists(Path.Combine(GameFolder, name)) Then result.Add(Path.Combine(GameFolder, name))
+                Dim archive As String = Path.Combine(GameFolder, name)
+                If File.Exists(archive) Then result.Add(archive)
             Next
         Next
         Return result
@@ -485,7 +488,6 @@ Public Class i68FifaForm
     ''' <summary>Rebuilds the .bh index of every archive that a selected button names.</summary>
     Public Sub RegenerateIndexes()
         Try
-            If Not Directory.Exists(GameFolder) Then Throw New DirectoryNotFoundException(GameFolder)
             Dim archives As List(Of String) = SelectedArchives()
             For i As Integer = 0 To archives.Count - 1
                 If Not Manager.RegenerateIndexFile(Path.ChangeExtension(archives(i), ".bh")) Then
@@ -505,7 +507,6 @@ Public Class i68FifaForm
     ''' </summary>
     Public Sub DeleteReferences()
         Try
-            If Not Directory.Exists(GameFolder) Then Throw New DirectoryNotFoundException(GameFolder)
             Dim archives As List(Of String) = SelectedArchives()
             For i As Integer = 0 To archives.Count - 1
                 Dim removed As New HashSet(Of UInteger)
