@@ -135,6 +135,11 @@ Public Class PatcherTests
         Assert.That(form.mnuDxPatch.Enabled, [Is].True)
         form.mnuDxPatch.PerformClick()
         Assert.That(OpenForm(Of i68ShowForm)().txtView.Text, Does.StartWith("Sample patch"))
+        CloseAll()
+        File.Move(Path.Combine(PatchData, "Patch.Txt"), Path.Combine(PatchData, "Patch.nfo"))
+        File.WriteAllText(Path.Combine(PatchData, "Info.Txt"), "Info text")
+        Start().mnuDxPatch.PerformClick()
+        Assert.That(OpenForm(Of i68ShowForm)().txtView.Text, [Is].EqualTo("Info text"))
     End Sub
 
     <Test>
