@@ -47,6 +47,20 @@ Public Module Helpers
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Puts a browser on the PATH that logs each address it is given; returns the log.</summary>
+    Public Function FakeBrowser() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "browser")
+        Dim log As String = Path.Combine(folder, "opened.log")
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(Path.Combine(folder, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & log & """" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(folder, "xdg-open") & """").WaitForExit()
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(folder) Then
+            Environment.SetEnvironmentVariable("PATH", folder & ":" & Environment.GetEnvironmentVariable("PATH"))
+        End If
+        If File.Exists(log) Then File.Delete(log)
+        Return log
+    End Function
+
     ''' <summary>Answers every message box while it runs, keeping the texts shown.</summary>
     Public Class MessageCatcher
         Implements IDisposable

@@ -165,4 +165,18 @@ Public Class PatcherTests
         again.mnuDxLanguagesIng.PerformClick()
         Assert.That(again.mnuDxExit.Text, [Is].EqualTo("Exit"))
     End Sub
+
+    <Test>
+    Public Sub Links_HandEachAddressToTheBrowser()
+        Dim log As String = FakeBrowser()
+        Dim form As Patcher = Start()
+        For Each item As ToolStripItem In form.mnuDxLinks.DropDownItems
+            item.PerformClick()
+        Next
+        Pump(Function() File.Exists(log) AndAlso File.ReadAllLines(log).Length = 6)
+        Assert.That(File.ReadAllLines(log), [Is].EquivalentTo(Links))
+    End Sub
+
+    Public Shared ReadOnly Links As String() = {"http://www.fifamania.it/", "http://italia.soccergaming.com/forum/index.php?showforum=163", "http://www.fifa-master.com/",
+        "http://www.fifasoccer.ru/en", "http://www.rsssf.com/nersssf.html", "http://www.soccergaming.com/forums/forumdisplay.php?f=239"}
 End Class

@@ -150,4 +150,62 @@ Public Class RegeneratorTests
         Pump(Function() form.IsDisposed)
         Assert.That(form.IsDisposed, [Is].True)
     End Sub
+
+    Private ReadOnly PrgData As String = Path.Combine(Path.GetDirectoryName(GetType(Regenerator).Assembly.Location), "PrgData")
+
+    <Test>
+    Public Sub Links_HandEachAddressToTheBrowserAndWithoutOneSaySo()
+        Dim log As String = FakeBrowser()
+        Dim form As Regenerator = Start()
+        For Each item As ToolStripItem In form.mnuDxLinks.DropDownItems
+            item.PerformClick()
+        Next
+        Pump(Function() File.Exists(log) AndAlso File.ReadAllLines(log).Length = 6)
+        Assert.That(File.ReadAllLines(log), [Is].EquivalentTo(PatcherTests.Links))
+        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", PrgData)
+        Try
+            Using catcher As New MessageCatcher
+                form.mnuDxLinksRSSSF.PerformClick()
+                Pump(Function() catcher.Texts.Count > 0)
+                Assert.That(catcher.Texts, [Is].EqualTo({Sentinel.MessageText(401, "http://www.rsssf.com/nersssf.html")}))
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub Info_FallsBackToInfo1AndWithNeitherOpensNothing()
+        Dim form As Regenerator = Start()
+        form.mnuDxLanguagesIta.PerformClick()
+        Try
+            File.Move(Path.Combine(PrgData, "Info2.htm"), Path.Combine(PrgData, "Info2.htm.away"))
+            form.mnuDxInfo.PerformClick()
+            Assert.That(OpenForm(Of i68ShowForm)().CurrentFileName, Does.EndWith("Info1.htm"))
+            OpenForm(Of i68ShowForm)().Dispose()
+            File.Move(Path.Combine(PrgData, "Info1.htm"), Path.Combine(PrgData, "Info1.htm.away"))
+            form.mnuDxInfo.PerformClick()
+            Application.DoEvents()
+            Assert.That(OpenForm(Of i68ShowForm)(), [Is].Null)
+        Finally
+            For Each name As String In {"Info1.htm", "Info2.htm"}
+                If File.Exists(Path.Combine(PrgData, name & ".away")) Then File.Move(Path.Combine(PrgData, name & ".away"), Path.Combine(PrgData, name))
+            Next
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub Languages_AKeyMissingFromTheFileFallsBackToEnglish()
+        Dim italian As String = Path.Combine(PrgData, "Lang2.ini")
+        Dim text As String = File.ReadAllText(italian)
+        File.WriteAllText(italian, text.Replace("Exit=Esci" & vbLf, ""))
+        Try
+            Dim form As Regenerator = Start()
+            form.mnuDxLanguagesIta.PerformClick()
+            Assert.That({form.mnuDxExit.Text, form.btnGo.Text}, [Is].EqualTo({"Exit", "VAI!"}))
+        Finally
+            File.WriteAllText(italian, text)
+        End Try
+    End Sub
 End Class

@@ -4,8 +4,13 @@ Public Class i68Functions
     Public Shared Sub ShowWebPage(ByVal url As String)
         Try
             Process.Start(New ProcessStartInfo(url) With {.UseShellExecute = True})
-        Catch ex As Exception
-            Sentinel.ShowMessage(401, url)
+        Catch
+            ' Mono cannot start the desktop's opener through the shell: it is called by name.
+            Try
+                Process.Start(New ProcessStartInfo("xdg-open", """" & url & """") With {.UseShellExecute = False})
+            Catch ex As Exception
+                Sentinel.ShowMessage(401, url)
+            End Try
         End Try
     End Sub
 
