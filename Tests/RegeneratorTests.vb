@@ -208,4 +208,15 @@ Public Class RegeneratorTests
             File.WriteAllText(italian, text)
         End Try
     End Sub
+
+    <Test>
+    Public Sub FlagButton_StepsThroughTheThreeLanguages()
+        Dim form As Regenerator = Start()
+        Dim seen As New List(Of String)
+        For i As Integer = 1 To 3
+            form.btnFlag.PerformClick()
+            seen.Add(form.CurrentLanguage.ToString & " " & form.btnGo.Text)
+        Next
+        Assert.That(seen, [Is].EqualTo({"Italian VAI!", "Polish START", "English GO!"}))
+    End Sub
 End Class
