@@ -61,6 +61,16 @@ Public Module Helpers
         Return log
     End Function
 
+    ''' <summary>Clicks every entry of a Links menu with the logging browser on the PATH; returns the addresses it was given.</summary>
+    Public Function OpenEveryLink(ByVal links As ToolStripMenuItem) As String()
+        Dim log As String = FakeBrowser()
+        For Each item As ToolStripItem In links.DropDownItems
+            item.PerformClick()
+        Next
+        Pump(Function() File.Exists(log) AndAlso File.ReadAllLines(log).Length = links.DropDownItems.Count)
+        Return File.ReadAllLines(log)
+    End Function
+
     ''' <summary>Answers every message box while it runs, keeping the texts shown.</summary>
     Public Class MessageCatcher
         Implements IDisposable

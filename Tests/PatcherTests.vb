@@ -168,13 +168,8 @@ Public Class PatcherTests
 
     <Test>
     Public Sub Links_HandEachAddressToTheBrowser()
-        Dim log As String = FakeBrowser()
         Dim form As Patcher = Start()
-        For Each item As ToolStripItem In form.mnuDxLinks.DropDownItems
-            item.PerformClick()
-        Next
-        Pump(Function() File.Exists(log) AndAlso File.ReadAllLines(log).Length = 6)
-        Assert.That(File.ReadAllLines(log), [Is].EquivalentTo(Links))
+        Assert.That(OpenEveryLink(form.mnuDxLinks), [Is].EquivalentTo(Links))
     End Sub
 
     Public Shared ReadOnly Links As String() = {"http://www.fifamania.it/", "http://italia.soccergaming.com/forum/index.php?showforum=163", "http://www.fifa-master.com/",

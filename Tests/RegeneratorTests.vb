@@ -155,13 +155,8 @@ Public Class RegeneratorTests
 
     <Test>
     Public Sub Links_HandEachAddressToTheBrowserAndWithoutOneSaySo()
-        Dim log As String = FakeBrowser()
         Dim form As Regenerator = Start()
-        For Each item As ToolStripItem In form.mnuDxLinks.DropDownItems
-            item.PerformClick()
-        Next
-        Pump(Function() File.Exists(log) AndAlso File.ReadAllLines(log).Length = 6)
-        Assert.That(File.ReadAllLines(log), [Is].EquivalentTo(PatcherTests.Links))
+        Assert.That(OpenEveryLink(form.mnuDxLinks), [Is].EquivalentTo(PatcherTests.Links))
         Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", PrgData)
         Try
