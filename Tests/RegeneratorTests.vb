@@ -94,8 +94,12 @@ Public Class RegeneratorTests
     <Test>
     Public Sub Go_Job1_RebuildsOnly()
         File.WriteAllBytes(Path.Combine(i68GameManager.GamePath, "Game", "data0.bh"), {66, 72, 86, 67, 0, 0, 0, 0})
-        RunJob(1, 0)
+        Dim form As Regenerator = RunJob(1, 0)
         Assert.That(Records("data0.bh"), [Is].EqualTo(6))
+        Dim time As String = form.bbBar.Text
+        form.StartProcess = form.StartProcess.AddHours(-1)
+        form.btnFlag.PerformClick()
+        Assert.That(form.bbBar.Text, [Is].EqualTo(time))
     End Sub
 
     <Test>

@@ -88,6 +88,7 @@ Public Class i68FifaForm
 
     Private _currentJob As Integer
     Private _status As FormStatusModes = FormStatusModes.StandBy
+    Private _workTime As TimeSpan
     Private _mainText As String = ""
     Private _hasIniFile As Boolean
     Private _languagesCount As Integer = 2
@@ -242,6 +243,7 @@ Public Class i68FifaForm
         End Get
         Set(value As FormStatusModes)
             _status = value
+            If value = FormStatusModes.IsFinished Then _workTime = Date.Now - StartProcess
             OnUiThread(AddressOf ShowStatus)
         End Set
     End Property
@@ -279,7 +281,7 @@ Public Class i68FifaForm
             Case FormStatusModes.IsFinished
                 lblStatus.Text = Word("MainWords", "StatusFinished", "Finished")
                 bbBar.Value = bbBar.Maximum
-                bbBar.Text = (Date.Now - StartProcess).ToString("hh\:mm\:ss")
+                bbBar.Text = _workTime.ToString("hh\:mm\:ss")
             Case Else
                 lblStatus.Text = Word("MainWords", "StatusReady", "Ready")
                 bbBar.Value = 0
@@ -343,6 +345,14 @@ Public Class i68FifaForm
         MyBase.OnLoad(e)
         isLoading = False
         If closeAfterLoad Then BeginInvoke(New MethodInvoker(AddressOf Close))
+    End Sub
+
+    ''' <summary>Shows the controls front to back as Controls orders them, as Mono's first showing may not.</summary>
+    Protected Overrides Sub OnShown(ByVal e As EventArgs)
+        For Each c As Control In Controls.Cast(Of Control).Reverse().ToArray()
+            c.BringToFront()
+        Next
+        MyBase.OnShown(e)
     End Sub
 
     ''' <summary>Ends the program; from a work thread, that thread ends here too.</summary>
