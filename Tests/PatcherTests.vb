@@ -39,12 +39,21 @@ Public Class PatcherTests
 
     <Test>
     Public Sub Start_AppliesPatchIniAndListsTheFiles()
-        Dim form As Patcher = Start()
+        Dim form As New Patcher
+        Dim uiThread As System.Threading.Thread = System.Threading.Thread.CurrentThread
+        Dim changedOffUiThread As Boolean
+        Dim onChange As EventHandler = Sub() changedOffUiThread = changedOffUiThread OrElse System.Threading.Thread.CurrentThread IsNot uiThread
+        AddHandler form.bop2.EnabledChanged, onChange
+        AddHandler form.bop3.EnabledChanged, onChange
+        AddHandler form.mnuDxPatch.EnabledChanged, onChange
+        form.Show()
+        Application.DoEvents()
         Assert.That(form.lblPatchName.Text, [Is].EqualTo("Sample Patch"))
         Assert.That(form.lblPatchName.ForeColor.ToArgb, [Is].EqualTo(Color.FromArgb(255, 215, 0).ToArgb))
         Assert.That(form.BackColor.ToArgb, [Is].EqualTo(Color.FromArgb(40, 60, 90).ToArgb))
         Assert.That(File.Exists(Path.Combine(PatchData, "data", "sceneassets", "heads", "head_9_0.rx3")), [Is].True)
-        Assert.That({form.bop2.Enabled, form.bop3.Enabled, form.btnPreview.Enabled}, [Is].EqualTo({True, True, True}))
+        Assert.That({form.bop2.Enabled, form.bop3.Enabled, form.btnPreview.Enabled, form.mnuDxPatch.Enabled}, [Is].EqualTo({True, True, True, True}))
+        Assert.That(changedOffUiThread, [Is].False)
     End Sub
 
     <Test>

@@ -477,7 +477,7 @@ Public Class Regenerator
             Me.CurrentStatus = FormStatusModes.IsFinished
             Me.MainLabelText = CStr(message2)
             ' On failure this also stops in an attached debugger.
-            Debugger.Break()
+            If Debugger.IsAttached Then Debugger.Break()
         End If
         '
         End Sub

@@ -253,10 +253,9 @@ Public Class Patcher
                 ' *** Lettura Opzioni generali ***
                 .SectionName = "Options"
                 .KeyName = "ShowBackgroundImage"
-                ' Convert.ToBoolean throws on any text other than True or False. The empty Catch
-                ' then skips every setting after the failing key, including names, language and
-                ' colours.
-                Dim showBGImage As Boolean = Convert.ToBoolean(.ReadKey)
+                ' An option counts as on only when its value is True, in any case. A missing or
+                ' other value is off.
+                Dim showBGImage As Boolean = (.ReadKey.ToLower = "true")
                 .SectionName = "Colors"
                 .KeyName = "Background"
                 Dim BGColor As String = .ReadKey
@@ -319,7 +318,7 @@ Public Class Patcher
                 .SectionName = "Options"
                 .KeyName = "ShowUserData"
                 Dim showData As String = .ReadKey()
-                Dim displayInfo As Boolean = Convert.ToBoolean(.ReadKey)
+                Dim displayInfo As Boolean = (.ReadKey.ToLower = "true")
                 ' When patch data is shown on the labels, the title is blanked so the name does
                 ' not appear twice.
                 If displayInfo Then
@@ -331,7 +330,7 @@ Public Class Patcher
 
                 ' *** Opzioni per Manuale/Readme/Features ***
                 .KeyName = "HasFeaturesTXTFile"
-                Dim hasFTFile As Boolean = Convert.ToBoolean(.ReadKey)
+                Dim hasFTFile As Boolean = (.ReadKey.ToLower = "true")
 
                 ' *** Gestione Lingua nativa della Patch ***
                 .KeyName = "DefaultLanguage"
@@ -444,7 +443,7 @@ Public Class Patcher
         Else
             MainLabelText = Msg2
             WriteLogLine(Msg2)
-            Stop
+            If Debugger.IsAttached Then Stop
         End If
         trdWork.Abort()
     End Sub
@@ -497,7 +496,7 @@ Public Class Patcher
         Else
             CurrentStatus = FormStatusModes.HasFinished
             MainLabelText = Msg2
-            Stop
+            If Debugger.IsAttached Then Stop
         End If
         trdWork.Abort()
     End Sub
@@ -801,6 +800,8 @@ Public Class Patcher
     End Sub
 
     Public Sub PredisponiFiles(ByVal myFileList As List(Of String))
+        ' This runs on the scan thread, so control changes are posted to the window's thread and
+        ' waited for. Invoke would run them in place while the window is still loading.
         If myFileList.Count > 0 Then
             For Each tmpFile As String In myFileList
                 Dim newFile As New PatchFile With {
@@ -866,10 +867,10 @@ Public Class Patcher
                                     ' here are case-sensitive.
                                     If IO.Path.GetExtension(tmpItem) = ".dbt" Or IO.Path.GetExtension(tmpItem) = ".dbc" Then
                                         RequiresDatabase = True
-                                        bop2.Enabled = True
+                                        EndInvoke(BeginInvoke(Sub() bop2.Enabled = True))
                                     End If
                                     If IO.Path.GetExtension(tmpItem) = ".rmc" Or IO.Path.GetExtension(tmpItem) = ".lua" Then
-                                        bop3.Enabled = True
+                                        EndInvoke(BeginInvoke(Sub() bop3.Enabled = True))
                                     End If
                             End Select
                         Next
@@ -892,13 +893,13 @@ Public Class Patcher
                         If IO.Path.GetFileName(newFile.SourceName).ToLower = "patch" & IO.Path.GetExtension(newFile.SourceName).ToLower Then
                             ' A patch.txt, .nfo or .doc only enables the Patch menu. Files of
                             ' these types are never added to the install list.
-                            mnuDxPatch.Enabled = True
+                            EndInvoke(BeginInvoke(Sub() mnuDxPatch.Enabled = True))
                         End If
                     Case ".dbt", ".dbc", ".db"
                         ' *** Database OpenSource ***
                         PatchFileList.Add(newFile)
                         RequiresDatabase = True
-                        bop2.Enable()
+                        EndInvoke(BeginInvoke(Sub() bop2.Enable()))
                     Case ".jpg", ".jpeg", ".bmp", ".png"
                         ' *** Elaborati nel layout di Riempimento del Form ***
                         If IO.Path.GetFileName(newFile.SourceName).ToLower <> "patch" & IO.Path.GetExtension(newFile.SourceName) Then
@@ -910,7 +911,7 @@ Public Class Patcher
                         ' Do Nothing
                     Case ".lua", ".rmc"
                         PatchFileList.Add(newFile)
-                        bop3.Enable()
+                        EndInvoke(BeginInvoke(Sub() bop3.Enable()))
                     Case Else
                         ' *** Files Normali ***
                         PatchFileList.Add(newFile)
