@@ -847,9 +847,9 @@ Public Class Patcher
                         ' paths do not exist on disk yet when the PatchFile entries are created.
                         For Each tmpItem As String In NewRAR.FileList
                             Dim newPatchRarFile As New PatchFile
-                            Dim tmpDinalFie As String = IO.Path.GetExtension(tmpItem)
+                            Dim tmpExtension As String = IO.Path.GetExtension(tmpItem)
 
-                            Select Case tmpDinalFie
+                            Select Case tmpExtension
                                 Case "", ".exe", ".lnk", ".dll", ".rar", ".zip"
                                     ' Do Nothing
                                 Case ".txt", ".doc", ".nfo"
