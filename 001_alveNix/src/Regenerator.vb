@@ -434,23 +434,21 @@ Public Class Regenerator
 #End Region
 #Region "Metodi Pubblici Thread"
     Public Sub EseguiOperazioni()
-        ' Declared as Object, so the comparisons with "" below and the CStr calls rely on
-        ' late-bound conversion.
-        Dim message1 As Object
-        Dim message2 As Object
+        Dim succeededText As String
+        Dim failedText As String
         With LanguageReader
             .SectionName = "MainWords"
             ' Success message
             .KeyName = "OperationSucceeded"
-            message1 = .ReadKey
-            ' An empty key falls back to the English success text; message2 does the same for the
-            ' failure text.
-            If message1 = "" Then message1 = "Operation succeeded."
+            succeededText = .ReadKey
+            ' An empty key falls back to the English success text; failedText does the same for
+            ' the failure text.
+            If succeededText = "" Then succeededText = "Operation succeeded."
             '
             ' and Fail message
             .KeyName = "OperationFailed"
-            message2 = .ReadKey
-            If message2 = "" Then message2 = "Operation failed."
+            failedText = .ReadKey
+            If failedText = "" Then failedText = "Operation failed."
         End With
         ' Actual job
         StartProcess = Date.Now
@@ -472,10 +470,10 @@ Public Class Regenerator
             ' tell success from failure.
             isWorkCompleted = True
             Me.CurrentStatus = FormStatusModes.IsFinished
-            Me.MainLabelText = CStr(message1)
+            Me.MainLabelText = succeededText
         Else
             Me.CurrentStatus = FormStatusModes.IsFinished
-            Me.MainLabelText = CStr(message2)
+            Me.MainLabelText = failedText
             ' On failure this also stops in an attached debugger.
             If Debugger.IsAttached Then Debugger.Break()
         End If
@@ -687,32 +685,32 @@ Public Class Regenerator
         '
     End Sub
     Public Sub ImpostaMenuContestuale()
-        ' err holds the translated menu text, and an empty read selects the English fallback.
-        Dim err As String = ""
+        ' An empty read of a translated menu text selects its English fallback.
+        Dim translatedText As String = ""
         With LanguageReader
             .SectionName = "ContextMenu"
             '
             .KeyName = "Exit"
-            err = CStr(.ReadKey)
-            If err <> "" Then Me.mnuDxExit.Text = err Else Me.mnuDxExit.Text = "Exit"
+            translatedText = .ReadKey
+            If translatedText <> "" Then Me.mnuDxExit.Text = translatedText Else Me.mnuDxExit.Text = "Exit"
             '
             .KeyName = "WorkingFolder"
-            err = CStr(.ReadKey)
+            translatedText = .ReadKey
             ' The fallback text replaces the designer's "Set Main Game Folder" caption whenever
             ' the key is empty.
-            If err <> "" Then Me.mnuDxGameFolder.Text = err Else Me.mnuDxGameFolder.Text = "Set Working Folder"
+            If translatedText <> "" Then Me.mnuDxGameFolder.Text = translatedText Else Me.mnuDxGameFolder.Text = "Set Working Folder"
             '
             .KeyName = "Info"
-            err = CStr(.ReadKey)
-            If err <> "" Then Me.mnuDxInfo.Text = err Else Me.mnuDxInfo.Text = "Info"
+            translatedText = .ReadKey
+            If translatedText <> "" Then Me.mnuDxInfo.Text = translatedText Else Me.mnuDxInfo.Text = "Info"
             '
             .KeyName = "Languages"
-            err = CStr(.ReadKey)
-            If err <> "" Then Me.mnuDxLanguages.Text = err Else Me.mnuDxLanguages.Text = "Languages"
+            translatedText = .ReadKey
+            If translatedText <> "" Then Me.mnuDxLanguages.Text = translatedText Else Me.mnuDxLanguages.Text = "Languages"
             '
             .KeyName = "Links"
-            err = CStr(.ReadKey)
-            If err <> "" Then Me.mnuDxLinks.Text = err Else Me.mnuDxLinks.Text = "Links"
+            translatedText = .ReadKey
+            If translatedText <> "" Then Me.mnuDxLinks.Text = translatedText Else Me.mnuDxLinks.Text = "Links"
             '
         End With
         '
@@ -731,20 +729,20 @@ Public Class Regenerator
         ' texts.
         Me.SetMainToolTips(Tipper)
         '
-        Dim err As String = ""
+        Dim translatedText As String = ""
         With LanguageReader
             .SectionName = "ToolTips"
             ' Main
             .KeyName = "Main"
-            err = CStr(.ReadKey)
+            translatedText = .ReadKey
             ' Sets the form's tooltip and then the job combo's, each with an English fallback when
             ' its key reads empty.
-            If err <> "" Then Tipper.SetToolTip(Me, err) Else Tipper.SetToolTip(Me, "Click on right mouse button for features and info's.")
+            If translatedText <> "" Then Tipper.SetToolTip(Me, translatedText) Else Tipper.SetToolTip(Me, "Click on right mouse button for features and info's.")
             '
             ' List
             .KeyName = "JobsCb"
-            err = CStr(.ReadKey)
-            If err <> "" Then Tipper.SetToolTip(Me.cbJobs, err) Else Tipper.SetToolTip(Me.cbJobs, "Selects current regeneration options.")
+            translatedText = .ReadKey
+            If translatedText <> "" Then Tipper.SetToolTip(Me.cbJobs, translatedText) Else Tipper.SetToolTip(Me.cbJobs, "Selects current regeneration options.")
             '
         End With
         '

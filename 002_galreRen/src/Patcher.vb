@@ -399,18 +399,17 @@ Public Class Patcher
     End Sub
 
     Public Sub Disinstalla()
-        ' These are declared as Object so the localized text can be compared with "". When the
-        ' language file lacks a key, the English fallback is used.
-        Dim Msg1, Msg2, AppWord As Object
+        ' When the language file lacks a key, the English fallback is used.
+        Dim succeededText, failedText, AppWord As String
         Dim myINI As INIFile = LanguageReader
         With myINI
             .SectionName = "MainWords"
             .KeyName = "OperationSucceeded"
-            Msg1 = .ReadKey
-            If Msg1 = "" Then Msg1 = "Operation succeeded."
+            succeededText = .ReadKey
+            If succeededText = "" Then succeededText = "Operation succeeded."
             .KeyName = "OperationFailed"
-            Msg2 = .ReadKey
-            If Msg2 = "" Then Msg2 = "Operation failed."
+            failedText = .ReadKey
+            If failedText = "" Then failedText = "Operation failed."
             .SectionName = "AppWords"
             .KeyName = "Uninstalling"
             AppWord = .ReadKey
@@ -438,27 +437,27 @@ Public Class Patcher
 
         ' *** Salvataggio Output dell'Installazione ***
         If Not isWorkInterrupted Then
-            MainLabelText = Msg1
+            MainLabelText = succeededText
             CurrentStatus = FormStatusModes.HasFinished
         Else
-            MainLabelText = Msg2
-            WriteLogLine(Msg2)
+            MainLabelText = failedText
+            WriteLogLine(failedText)
             If Debugger.IsAttached Then Stop
         End If
         trdWork.Abort()
     End Sub
     Public Sub EseguiOperazioni()
         Dim IndexFile As String
-        Dim Msg1, Msg2, AppWord As Object
+        Dim succeededText, failedText, AppWord As String
         Dim myINI As INIFile = LanguageReader
         With myINI
             .SectionName = "MainWords"
             .KeyName = "OperationSucceeded"
-            Msg1 = .ReadKey
-            If Msg1 = "" Then Msg1 = "Operation succeeded."
+            succeededText = .ReadKey
+            If succeededText = "" Then succeededText = "Operation succeeded."
             .KeyName = "OperationFailed"
-            Msg2 = .ReadKey
-            If Msg2 = "" Then Msg2 = "Operation failed."
+            failedText = .ReadKey
+            If failedText = "" Then failedText = "Operation failed."
             .SectionName = "AppWords"
             .KeyName = "Patching"
             AppWord = .ReadKey
@@ -492,10 +491,10 @@ Public Class Patcher
             ' SetControls enables the Uninstall menu only once this flag is set.
             isWorkCompleted = True
             CurrentStatus = FormStatusModes.HasFinished
-            MainLabelText = Msg1
+            MainLabelText = succeededText
         Else
             CurrentStatus = FormStatusModes.HasFinished
-            MainLabelText = Msg2
+            MainLabelText = failedText
             If Debugger.IsAttached Then Stop
         End If
         trdWork.Abort()
