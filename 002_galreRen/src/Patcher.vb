@@ -317,7 +317,6 @@ Public Class Patcher
                 ' ***** Gestione Visibilità Info Sistema *****
                 .SectionName = "Options"
                 .KeyName = "ShowUserData"
-                Dim showData As String = .ReadKey()
                 Dim displayInfo As Boolean = (.ReadKey.ToLower = "true")
                 ' When patch data is shown on the labels, the title is blanked so the name does
                 ' not appear twice.
@@ -344,7 +343,6 @@ Public Class Patcher
                 ' ****** Gestione Colori Stringhe ****
                 .SectionName = "Colors"
                 Dim tmpColor As String
-                tmpColor = .ReadKey
                 .KeyName = "Title"
                 tmpColor = .ReadKey
                 If tmpColor <> "None" Then
@@ -401,8 +399,7 @@ Public Class Patcher
     Public Sub Disinstalla()
         ' When the language file lacks a key, the English fallback is used.
         Dim succeededText, failedText, AppWord As String
-        Dim myINI As INIFile = LanguageReader
-        With myINI
+        With LanguageReader
             .SectionName = "MainWords"
             .KeyName = "OperationSucceeded"
             succeededText = .ReadKey
@@ -449,8 +446,7 @@ Public Class Patcher
     Public Sub EseguiOperazioni()
         Dim IndexFile As String
         Dim succeededText, failedText, AppWord As String
-        Dim myINI As INIFile = LanguageReader
-        With myINI
+        With LanguageReader
             .SectionName = "MainWords"
             .KeyName = "OperationSucceeded"
             succeededText = .ReadKey
@@ -636,9 +632,8 @@ Public Class Patcher
     End Sub
     Public Sub ImpostaMenuContestuale()
         Dim tmpHint As String = ""
-        Dim myINI As INIFile = LanguageReader
 
-        With myINI
+        With LanguageReader
             ' *** Impostazioni Menu Contestuale ***
             .SectionName = "ContextMenu"
             .KeyName = "Exit"
@@ -695,9 +690,8 @@ Public Class Patcher
     End Sub
     Public Sub ImpostaTestoControlli()
         Dim tmpHint As String = ""
-        Dim myINI As INIFile = LanguageReader
 
-        With myINI
+        With LanguageReader
             ' *** Impostazioni LABEL Bottoni Standard ***
             .SectionName = "Controls"
             .KeyName = "ExitButton"
@@ -772,9 +766,8 @@ Public Class Patcher
         SetMainToolTips(Tipper)
 
         Dim tmpHint As String = ""
-        Dim myINI As INIFile = LanguageReader
 
-        With myINI
+        With LanguageReader
             ' *** Applicazione dei ToolTips dal file .INI di Lingua ***
             .SectionName = "ToolTips"
             .KeyName = "Main"
