@@ -12,7 +12,7 @@ Public Module Program
         Public Failed As Integer
 
         Public Sub TestStarted(test As ITest) Implements ITestListener.TestStarted
-                    End Sub
+        End Sub
 
         Public Sub TestFinished(result As ITestResult) Implements ITestListener.TestFinished
             If result.Test.IsSuite Then Return
