@@ -857,11 +857,11 @@ Public Class Patcher
                                     ' Inside archives only .dbt and .dbc mark the patch as needing
                                     ' the database. A loose .db file also does. Extension checks
                                     ' here are case-sensitive.
-                                    If IO.Path.GetExtension(tmpItem) = ".dbt" Or IO.Path.GetExtension(tmpItem) = ".dbc" Then
+                                    If tmpExtension = ".dbt" Or tmpExtension = ".dbc" Then
                                         RequiresDatabase = True
                                         EndInvoke(BeginInvoke(Sub() bop2.Enabled = True))
                                     End If
-                                    If IO.Path.GetExtension(tmpItem) = ".rmc" Or IO.Path.GetExtension(tmpItem) = ".lua" Then
+                                    If tmpExtension = ".rmc" Or tmpExtension = ".lua" Then
                                         EndInvoke(BeginInvoke(Sub() bop3.Enabled = True))
                                     End If
                             End Select
